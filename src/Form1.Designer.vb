@@ -64,12 +64,13 @@ Partial Class Form1
         Me.Label1.Font = New System.Drawing.Font("Quartz", 15.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label1.ForeColor = System.Drawing.Color.Black
         Me.Label1.Location = New System.Drawing.Point(0, 0)
-        Me.Label1.MinimumSize = New System.Drawing.Size(82, 26)
+        Me.Label1.MinimumSize = New System.Drawing.Size(0, 26)
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(82, 26)
         Me.Label1.TabIndex = 3
         Me.Label1.Text = "Wait..."
         Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.Label1.UseCompatibleTextRendering = True
         '
         'Timer1
         '
@@ -105,6 +106,7 @@ Partial Class Form1
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.Text = "XXXXXXXXXXX"
         Me.ClientSize = New System.Drawing.Size(83, 29)
         Me.ControlBox = False
         Me.Controls.Add(Me.Label1)
@@ -114,7 +116,7 @@ Partial Class Form1
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.Name = "Form1"
-        Me.Text = "XXXXXXXXXXX"
+        Me.ShowInTaskbar = False
         Me.ContextMenuStrip1.ResumeLayout(False)
         Me.ResumeLayout(False)
         Me.PerformLayout()

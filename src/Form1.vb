@@ -101,8 +101,8 @@ Public Class Form1
             Info_bulle = result("result")("LastUpdate").ToString
         End If
 
-        ' NotifyIcon.Text accepts at most 63 characters, so a long Texte or value fails here.
-        NotifyIcon1.Text = Texte & " = " & Label1.Text
+        ' NotifyIcon.Text accepts at most 63 characters, so a long Texte or value is cut there.
+        NotifyIcon1.Text = Strings.Left(Texte & " = " & Label1.Text, 63)
         ' The form follows the auto-sized label, plus 7 px for the border.
         Me.Width = Label1.Width + 7
         Dim ToolTip1 As New ToolTip

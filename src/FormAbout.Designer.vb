@@ -101,6 +101,7 @@ Partial Class FormAbout
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Text = "About"
         Me.ClientSize = New System.Drawing.Size(186, 252)
         Me.ControlBox = False
         Me.Controls.Add(Me.PictureBox4)
@@ -114,7 +115,6 @@ Partial Class FormAbout
         Me.MinimizeBox = False
         Me.Name = "FormAbout"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
-        Me.Text = "About"
         CType(Me.PictureBox4, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.PictureBox3, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).EndInit()
