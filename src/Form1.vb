@@ -87,14 +87,21 @@ Public Class Form1
         TextBox1.Text = Replace(TextBox1.Text, "]", "")
 
 
-        Dim result = JObject.Parse(TextBox1.Text)
+        ' A reply that is not JSON (an error page) or has no result leaves the last reading shown.
+        Dim result As JObject
+        Try
+            result = JObject.Parse(TextBox1.Text)
+        Catch ex As JsonReaderException
+            Exit Sub
+        End Try
+        If result("result") Is Nothing Then Exit Sub
 
 
         ' An empty or "0" type reads a device's Data; any other value reads a user variable's
         ' Value. This must match the URL choice in Timer1_Tick.
         If Type = "" Or Type = "0" Then ' lecture dune mesure
             Label1.Text = Prefixe & " " & result("result")("Data").ToString & " " & Suffixe
-            Info_bulle = result("result")("LastUpdate").ToString & " " & Suffixe
+            Info_bulle = result("result")("LastUpdate").ToString
         Else
 
             Label1.Text = Prefixe & " " & result("result")("Value").ToString & " " & Suffixe
@@ -105,7 +112,8 @@ Public Class Form1
         NotifyIcon1.Text = Strings.Left(Texte & " = " & Label1.Text, 63)
         ' The form follows the auto-sized label, plus 7 px for the border.
         Me.Width = Label1.Width + 7
-        Dim ToolTip1 As New ToolTip
+        ' One tooltip for the form's life, released with its components.
+        Static ToolTip1 As New ToolTip(components)
         ToolTip1.ShowAlways = True
         ToolTip1.SetToolTip(Label1, "LastUpdate: " & Info_bulle)
 

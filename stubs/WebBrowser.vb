@@ -1,7 +1,8 @@
 ' Stand-in for the browser engine behind Form1's WebBrowser1. Mono's WebBrowser has no engine,
 ' so its Navigate sends nothing; the .vbproj builds this class in its place when the build is
 ' not on Windows. Navigate gets the URL over HTTP, keeps the reply's body in DocumentText and
-' raises DocumentCompleted on the widget's thread. A request that fails raises nothing.
+' raises DocumentCompleted on the widget's thread. A request that fails gives an error page, as a
+' browser shows one.
 Namespace Global.System.Windows.Forms
     Public Class WebBrowser
         Inherits Control
@@ -14,9 +15,14 @@ Namespace Global.System.Windows.Forms
             AddHandler Client.DownloadStringCompleted,
                 Sub(sender, e)
                     Client.Dispose()
-                    If e.Error IsNot Nothing Then Return
-                    DocumentText = e.Result
-                    RaiseEvent DocumentCompleted(Me, New WebBrowserDocumentCompletedEventArgs(New Uri(urlString)))
+                    DocumentText = If(e.Error Is Nothing, e.Result, "<html><body>" & e.Error.Message & "</body></html>")
+                    ' Mono keeps to itself what a posted call throws; the engine hands it on, as for any
+                    ' window message, to Application.ThreadException.
+                    Try
+                        RaiseEvent DocumentCompleted(Me, New WebBrowserDocumentCompletedEventArgs(New Uri(urlString)))
+                    Catch ex As Exception
+                        Application.OnThreadException(ex)
+                    End Try
                 End Sub
             Client.DownloadStringAsync(New Uri(urlString))
         End Sub

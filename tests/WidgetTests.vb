@@ -121,17 +121,25 @@ Public Class WidgetTests
     <InlineData("1", "Salon", "T Absent °C")>
     <InlineData("0", "Station du jardin, au fond, entre la serre, le puits et le potager", "T 21.5 C °C")>
     Public Sub J3_J4_Releve_EtiquetteTexteDuPlateauEtReleveSuivant(ByVal Type As String, ByVal Texte As String, ByVal Etiquette As String)
+        Dim Widget As Form1
         Using Domoticz As New Serveur(Donnees)
-            Dim Widget = Demarrer(INI(Texte:=Texte, Type:=Type, Port:=Domoticz.Port))
+            Widget = Demarrer(INI(Texte:=Texte, Type:=Type, Port:=Domoticz.Port))
             Assert.True(Attendre(Function() Widget.Label1.Text <> "Wait..."))
             Assert.Equal(Etiquette, Widget.Label1.Text)
             Assert.Equal(Strings.Left(Texte & " = " & Etiquette, 63), Widget.NotifyIcon1.Text)
             Assert.Equal(Widget.Label1.Width + 7, Widget.Width)
 
             IO.File.WriteAllText(Domoticz.Donnees, Donnees.Replace("21.5", "22.0").Replace("Absent", "Present"))
-            Assert.True(Attendre(Function() Widget.Label1.Text = Etiquette.Replace("21.5", "22.0").Replace("Absent", "Present")))
-            Widget.Close()
+            Etiquette = Etiquette.Replace("21.5", "22.0").Replace("Absent", "Present")
+            Assert.True(Attendre(Function() Widget.Label1.Text = Etiquette))
+
+            ' A reply with no result (the idx is gone), then the engine's error page (no server): the last reading stays.
+            IO.File.WriteAllText(Domoticz.Donnees, "{""devices"": [], ""uservariables"": []}")
+            Assert.True(Attendre(Function() Not Widget.TextBox1.Text.Contains("result")))
         End Using
+        Assert.True(Attendre(Function() Widget.TextBox1.Text.StartsWith("<html>")))
+        Assert.Equal(Etiquette, Widget.Label1.Text)
+        Widget.Close()
     End Sub
 
     <Fact>
