@@ -21,7 +21,7 @@ Public Class FormAbout
         Process.Start("http://author-site.example/DON.html")
     End Sub
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FormAbout_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
     End Sub
 
