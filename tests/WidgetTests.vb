@@ -80,7 +80,7 @@ Public Class WidgetTests
         " ""uservariables"": [{""idx"": ""1"", ""Value"": ""Absent"", ""LastUpdate"": ""2026-12-15 07:30:00""}]}"
 
     <Fact>
-    Public Sub J1_SansINI_EcritLeModeleEtFerme()
+    Public Sub SansINI_EcritLeModeleEtFerme()
         Fichier = NouveauFichier()
         Dim Message As Form = Nothing
         Dim Fermeur As New Timer With {.Interval = 100}
@@ -102,7 +102,7 @@ Public Class WidgetTests
     End Sub
 
     <Fact>
-    Public Sub J2_AvecINI_PositionTitreIconeAspectEtMinuteur()
+    Public Sub AvecINI_PositionTitreIconeAspectEtMinuteur()
         For Each Cas In {Tuple.Create("0", Color.Black, Color.Chartreuse), Tuple.Create("1", Color.DarkGray, Color.Black)}
             Dim Widget = Demarrer(INI(Aspect:=Cas.Item1))
             Assert.Equal("Salon", Widget.Text)
@@ -115,12 +115,12 @@ Public Class WidgetTests
         Next
     End Sub
 
-    ' J3 (type 0: a device's Data) and J4 (type 1: a user variable's Value); the tray text is cut at 63 characters.
+    ' Type 0 reads a device's Data and type 1 a user variable's Value; the tray text is cut at 63 characters.
     <Theory>
     <InlineData("0", "Salon", "T 21.5 C °C")>
     <InlineData("1", "Salon", "T Absent °C")>
     <InlineData("0", "Station du jardin, au fond, entre la serre, le puits et le potager", "T 21.5 C °C")>
-    Public Sub J3_J4_Releve_EtiquetteTexteDuPlateauEtReleveSuivant(ByVal Type As String, ByVal Texte As String, ByVal Etiquette As String)
+    Public Sub Releve_EtiquetteTexteDuPlateauEtReleveSuivant(ByVal Type As String, ByVal Texte As String, ByVal Etiquette As String)
         Dim Widget As Form1
         Using Domoticz As New Serveur(Donnees)
             Widget = Demarrer(INI(Texte:=Texte, Type:=Type, Port:=Domoticz.Port))
@@ -143,7 +143,7 @@ Public Class WidgetTests
     End Sub
 
     <Fact>
-    Public Sub J5_Quitter_FermeEtEcritLaPositionQueLeDemarrageSuivantRelit()
+    Public Sub Quitter_FermeEtEcritLaPositionQueLeDemarrageSuivantRelit()
         Dim Widget = Demarrer(INI())
         Widget.Location = New Point(123, 45)
         Widget.Quitter_ToolStripMenuItem.PerformClick()
@@ -159,7 +159,7 @@ Public Class WidgetTests
     End Sub
 
     <Fact>
-    Public Sub J6_About_OuvreLaFenetreEtOKLaFerme()
+    Public Sub About_OuvreLaFenetreEtOKLaFerme()
         Dim Widget = Demarrer(INI())
         Widget.About_ToolStripMenuItem.PerformClick()
 
