@@ -57,7 +57,7 @@ Public Class WidgetTests
             Libre.Start()
             Port = CType(Libre.LocalEndpoint, Net.IPEndPoint).Port
             Libre.Stop()
-            Programme = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Domoticz.exe") & """ " & Port & " """ & Donnees & """") With {.UseShellExecute = False})
+            Programme = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Serveur).Assembly.Location), "Domoticz.exe") & """ " & Port & " """ & Donnees & """") With {.UseShellExecute = False})
             Assert.True(Attendre(AddressOf Ecoute))
         End Sub
 
