@@ -37,8 +37,7 @@ Public Class Form1
             Texte = LireINI("Widget", "Texte")
             Me.Text = Texte
             Icone = LireINI("Widget", "icone")
-            Dim ico As New Icon(Icone)
-            NotifyIcon1.Icon = ico
+            NotifyIcon1.Icon = New Icon(Icone)
             Frequence = LireINI("Widget", "Frequence")
             Aspect = LireINI("Widget", "Aspect")
 
